@@ -1,0 +1,90 @@
+Imports Palmaker_Easy_GUI
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Drives the real Form1 from the program's folder, where the build places rctpalmaker.exe.
+Public Class Form1Tests
+    Implements IDisposable
+
+    Private ReadOnly home As String = AppDomain.CurrentDomain.BaseDirectory
+
+    ' Under Mono, xunit's AppDomain has a base directory without the closing separator that the
+    ' program's own start gives it, and Form1 adds its file names straight to it.
+    Shared Sub New()
+        Dim setup As AppDomainSetup = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain)
+        If Not setup.ApplicationBase.EndsWith(IO.Path.DirectorySeparatorChar) Then setup.ApplicationBase += IO.Path.DirectorySeparatorChar
+    End Sub
+    Private ReadOnly work As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+    Private ReadOnly form As New Form1()
+
+    ' A 2 by 2 24-bit bitmap: red, green / blue, white.
+    Private Function MakeBitmap() As String
+        Dim path As String = IO.Path.Combine(work, "water.bmp")
+        Using picture As New Bitmap(2, 2, Imaging.PixelFormat.Format24bppRgb)
+            picture.SetPixel(0, 0, Color.Red) : picture.SetPixel(1, 0, Color.Lime)
+            picture.SetPixel(0, 1, Color.Blue) : picture.SetPixel(1, 1, Color.White)
+            picture.Save(path, Imaging.ImageFormat.Bmp)
+        End Using
+        Return path
+    End Function
+
+    Private Function Open(ParamArray answers() As String) As DialogAnswerer
+        Dim answerer As New DialogAnswerer(answers)
+        form.Show()
+        Return answerer
+    End Function
+
+    <Fact>
+    Public Sub StartStaysOpenOnlyBesideThePaletteMaker()
+        Using answerer = Open()
+            Application.DoEvents()
+            Assert.True(form.Visible)
+            Assert.Empty(answerer.Seen)
+        End Using
+        IO.File.Move(home + "rctpalmaker.exe", home + "rctpalmaker.off")
+        Try
+            Dim lone As New Form1()
+            Using answerer As New DialogAnswerer()
+                lone.Show()
+                Assert.StartsWith("Invalid location: You must place this program", Assert.Single(answerer.Seen))
+            End Using
+            Assert.True(lone.IsDisposed)
+        Finally
+            IO.File.Move(home + "rctpalmaker.off", home + "rctpalmaker.exe")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HelpShowsTheFiveInstructionsInOrder()
+        Using answerer = Open()
+            form.Button4.PerformClick()
+            Dim starts() As String = {"Welcome!", "Step 1:", "Step 2:", "Step 3:", "if your pallete"}
+            Assert.Equal(starts.Select(Function(s) "Instructions: " + s), answerer.Seen.Select(Function(s, i) s.Substring(0, 14 + starts(i).Length)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LoadImageCopiesItBesideTheProgramAndEnablesSaving()
+        Dim chosen As String = MakeBitmap()
+        IO.File.WriteAllText(home + "IMAGE.BMP", "older")
+        Using Open("Cancel")
+            form.Button1.PerformClick()
+        End Using
+        Assert.Null(form.PictureBox1.Image)
+        Assert.Equal("older", IO.File.ReadAllText(home + "IMAGE.BMP"))
+        Assert.False(form.TextBox1.Enabled OrElse form.Button2.Enabled)
+
+        form.OpenFileDialog1.FileName = chosen
+        Using Open("Open")
+            form.Button1.PerformClick()
+        End Using
+        Assert.Equal(New Size(2, 2), form.PictureBox1.Image.Size)
+        Assert.Equal(IO.File.ReadAllBytes(chosen), IO.File.ReadAllBytes(home + "IMAGE.BMP"))
+        Assert.True(form.TextBox1.Enabled AndAlso form.Button2.Enabled)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Dispose()
+        IO.Directory.Delete(work, True)
+    End Sub
+End Class
