@@ -43,9 +43,9 @@ Public Class Form1
                 fname = ""
                 Do
                     i = i + 1
-                    ' This walks back from the end of the path to the last backslash, so fname
-                    ' holds only the file name.
-                    If Mid(SaveFileDialog1.FileName, Len(SaveFileDialog1.FileName) - (i - 1), 1) = "\" Then
+                    ' This walks back from the end of the path to the last directory separator, so
+                    ' fname holds only the file name.
+                    If Mid(SaveFileDialog1.FileName, Len(SaveFileDialog1.FileName) - (i - 1), 1) = System.IO.Path.DirectorySeparatorChar Then
                         Exit Do
                     End If
                     fname = Mid$(SaveFileDialog1.FileName, Len(SaveFileDialog1.FileName) - (i - 1), 1) + fname

@@ -1,5 +1,6 @@
 ' Answers Form1's modal dialogs as a user would: a timer on the test's own thread finds the open
-' dialog and clicks its button, the next of the given answers ("OK" once they are used up).
+' dialog and posts a click on its button, the next of the given answers ("OK" once they are used
+' up), so that a dialog opened by that click is answered too.
 ' Each message box is noted as "caption: text".
 Friend Class DialogAnswerer
     Implements IDisposable
@@ -21,7 +22,7 @@ Friend Class DialogAnswerer
             Dim text = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If text IsNot Nothing Then Seen.Add(dialog.Text + ": " + text.GetValue(dialog))
             If answers.Count > 0 Then answers.Dequeue()
-            button.PerformClick()
+            dialog.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
         Next
     End Sub
 

@@ -83,6 +83,43 @@ Public Class Form1Tests
         Assert.True(form.TextBox1.Enabled AndAlso form.Button2.Enabled)
     End Sub
 
+    ' Loads the test's bitmap, types an in-game name with a quote and a percent sign, and saves to
+    ' the given path from the program's folder, the dialogs answered in turn.
+    Private Function Save(ByVal target As String, ParamArray answers() As String) As DialogAnswerer
+        form.OpenFileDialog1.FileName = MakeBitmap()
+        form.SaveFileDialog1.FileName = target
+        Environment.CurrentDirectory = home
+        Dim answerer As DialogAnswerer = Open(New String() {"Open", "Save"}.Concat(answers).ToArray())
+        form.Button1.PerformClick()
+        form.TextBox1.Text = "Blue ""water"" 100%"
+        form.Button2.PerformClick()
+        Return answerer
+    End Function
+
+    <Fact>
+    Public Sub SaveDataFileCopiesWhatThePaletteMakerWrote()
+        Dim target As String = IO.Path.Combine(work, "WATER.DAT")
+        IO.File.WriteAllText(target, "older")
+        Using answerer = Save(target)
+            Assert.Equal({"Object: WATER", "Name: Blue water 100%", "FF0000 00FF00", "0000FF FFFFFF"}, IO.File.ReadAllLines(target))
+            Assert.False(IO.File.Exists(home + "WATER.DAT"))
+            Assert.Equal("Success!: File save was successful!", answerer.Seen.Last())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveDataFileRefusesLongNamesAndTheProgramsFolder()
+        IO.File.Delete(home + "rctpalmaker.bat")
+        Dim refusals(,) As String = {{IO.Path.Combine(work, "ABCDEFGHI.DAT"), "Filename too long: The filename must be less than 8 characters"},
+                                     {home + "WATER.DAT", "ERROR: You must use a directory that is not the palmaker directory."}}
+        For i As Integer = 0 To 1
+            Using answerer = Save(refusals(i, 0))
+                Assert.Equal(refusals(i, 1), answerer.Seen.Last())
+            End Using
+            Assert.False(IO.File.Exists(refusals(i, 0)) OrElse IO.File.Exists(home + "rctpalmaker.bat"))
+        Next
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
         IO.Directory.Delete(work, True)
