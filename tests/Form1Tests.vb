@@ -7,6 +7,8 @@ Public Class Form1Tests
     Implements IDisposable
 
     Private ReadOnly home As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly work As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+    Private ReadOnly form As New Form1()
 
     ' Under Mono, xunit's AppDomain has a base directory without the closing separator that the
     ' program's own start gives it, and Form1 adds its file names straight to it.
@@ -14,8 +16,6 @@ Public Class Form1Tests
         Dim setup As AppDomainSetup = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain)
         If Not setup.ApplicationBase.EndsWith(IO.Path.DirectorySeparatorChar) Then setup.ApplicationBase += IO.Path.DirectorySeparatorChar
     End Sub
-    Private ReadOnly work As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
-    Private ReadOnly form As New Form1()
 
     ' A 2 by 2 24-bit bitmap: red, green / blue, white.
     Private Function MakeBitmap() As String
@@ -84,12 +84,12 @@ Public Class Form1Tests
     End Sub
 
     ' Loads the test's bitmap, types an in-game name with a quote and a percent sign, and saves to
-    ' the given path from the program's folder, the dialogs answered in turn.
-    Private Function Save(ByVal target As String, ParamArray answers() As String) As DialogAnswerer
+    ' the given path from the program's folder.
+    Private Function Save(ByVal target As String) As DialogAnswerer
         form.OpenFileDialog1.FileName = MakeBitmap()
         form.SaveFileDialog1.FileName = target
         Environment.CurrentDirectory = home
-        Dim answerer As DialogAnswerer = Open(New String() {"Open", "Save"}.Concat(answers).ToArray())
+        Dim answerer As DialogAnswerer = Open("Open", "Save")
         form.Button1.PerformClick()
         form.TextBox1.Text = "Blue ""water"" 100%"
         form.Button2.PerformClick()
@@ -99,7 +99,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub SaveDataFileCopiesWhatThePaletteMakerWrote()
         Dim target As String = IO.Path.Combine(work, "WATER.DAT")
-        IO.File.WriteAllText(target, "older")
+        IO.File.WriteAllText(target, "older") ' the save dialog's prompt to replace it is answered OK
         Using answerer = Save(target)
             Assert.Equal({"Object: WATER", "Name: Blue water 100%", "FF0000 00FF00", "0000FF FFFFFF"}, IO.File.ReadAllLines(target))
             Assert.False(IO.File.Exists(home + "WATER.DAT"))
