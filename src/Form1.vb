@@ -70,12 +70,16 @@ Public Class Form1
             ' the in-game name stays one argument.
             sw.WriteLine("RCTPALMAKER " + ControlChars.Quote + Strings.Left(fname, Len(fname) - 4).Replace("%", "%%") + ControlChars.Quote + " " + ControlChars.Quote + fname.Replace("%", "%%") + ControlChars.Quote + " " + ControlChars.Quote + TextBox1.Text.Replace(ControlChars.Quote, "").Replace("%", "%%") + ControlChars.Quote + " " + ControlChars.Quote + "IMAGE.BMP" + ControlChars.Quote)
             sw.Close()
-            Shell(System.AppDomain.CurrentDomain.BaseDirectory + "rctpalmaker.bat", AppWinStyle.NormalFocus)
-            ' Shell returns without waiting for the tool, so this polls once a second until its
-            ' output appears; the form stays blocked until then.
-            Do Until System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory + fname)
-                System.Threading.Thread.Sleep(1000)
-            Loop
+            ' The batch file names the tool and the image without a folder, and the file dialogs
+            ' may have left the current folder elsewhere.
+            System.IO.Directory.SetCurrentDirectory(System.AppDomain.CurrentDomain.BaseDirectory)
+            ' Shell waits for the tool to finish, so its output is complete or missing; the form
+            ' stays blocked until then.
+            Shell(System.AppDomain.CurrentDomain.BaseDirectory + "rctpalmaker.bat", AppWinStyle.NormalFocus, True)
+            If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory + fname) = False Then
+                MessageBox.Show("The pallete maker did not make the data file. Check that your image is a 24 bit bitmap.", "ERROR")
+                Return
+            End If
             ' File.Copy throws if the target exists, so any old file is removed first.
             If System.IO.File.Exists(SaveFileDialog1.FileName) = True Then
                 System.IO.File.Delete(SaveFileDialog1.FileName)

@@ -17,10 +17,10 @@ Public Class Form1Tests
         If Not setup.ApplicationBase.EndsWith(IO.Path.DirectorySeparatorChar) Then setup.ApplicationBase += IO.Path.DirectorySeparatorChar
     End Sub
 
-    ' A 2 by 2 24-bit bitmap: red, green / blue, white.
-    Private Function MakeBitmap() As String
+    ' A 2 by 2 bitmap, 24-bit unless told otherwise: red, green / blue, white.
+    Private Function MakeBitmap(Optional ByVal format As Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb) As String
         Dim path As String = IO.Path.Combine(work, "water.bmp")
-        Using picture As New Bitmap(2, 2, Imaging.PixelFormat.Format24bppRgb)
+        Using picture As New Bitmap(2, 2, format)
             picture.SetPixel(0, 0, Color.Red) : picture.SetPixel(1, 0, Color.Lime)
             picture.SetPixel(0, 1, Color.Blue) : picture.SetPixel(1, 1, Color.White)
             picture.Save(path, Imaging.ImageFormat.Bmp)
@@ -84,11 +84,12 @@ Public Class Form1Tests
     End Sub
 
     ' Loads the test's bitmap, types an in-game name with a quote and a percent sign, and saves to
-    ' the given path from the program's folder.
-    Private Function Save(ByVal target As String) As DialogAnswerer
-        form.OpenFileDialog1.FileName = MakeBitmap()
+    ' the given path, with the current folder left at the chosen files' folder as Windows's file
+    ' dialogs leave it.
+    Private Function Save(ByVal target As String, Optional ByVal format As Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb) As DialogAnswerer
+        form.OpenFileDialog1.FileName = MakeBitmap(format)
         form.SaveFileDialog1.FileName = target
-        Environment.CurrentDirectory = home
+        Environment.CurrentDirectory = work
         Dim answerer As DialogAnswerer = Open("Open", "Save")
         form.Button1.PerformClick()
         form.TextBox1.Text = "Blue ""water"" 100%"
@@ -108,7 +109,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub SaveDataFileRefusesLongNamesAndTheProgramsFolder()
+    Public Sub SaveDataFileRefusesLongNamesTheProgramsFolderAndWhatThePaletteMakerRejects()
         IO.File.Delete(home + "rctpalmaker.bat")
         Dim refusals(,) As String = {{IO.Path.Combine(work, "ABCDEFGHI.DAT"), "Filename too long: The filename must be less than 8 characters"},
                                      {home + "WATER.DAT", "ERROR: You must use a directory that is not the palmaker directory."}}
@@ -118,6 +119,12 @@ Public Class Form1Tests
             End Using
             Assert.False(IO.File.Exists(refusals(i, 0)) OrElse IO.File.Exists(home + "rctpalmaker.bat"))
         Next
+        ' The palette maker refuses a 32-bit bitmap and writes nothing.
+        Dim target As String = IO.Path.Combine(work, "WATER.DAT")
+        Using answerer = Save(target, Imaging.PixelFormat.Format32bppRgb)
+            Assert.Equal("ERROR: The pallete maker did not make the data file. Check that your image is a 24 bit bitmap.", answerer.Seen.Last())
+        End Using
+        Assert.False(IO.File.Exists(target))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
