@@ -58,7 +58,7 @@ Public Class Form1
             End If
             ' The tool writes its output here, so saving to this same path would have the file
             ' deleted before it is copied.
-            If System.AppDomain.CurrentDomain.BaseDirectory + fname = SaveFileDialog1.FileName Then
+            If String.Equals(System.AppDomain.CurrentDomain.BaseDirectory + fname, SaveFileDialog1.FileName, StringComparison.OrdinalIgnoreCase) Then
                 MessageBox.Show("You must use a directory that is not the palmaker directory.", "ERROR")
                 Return
             End If
