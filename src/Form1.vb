@@ -19,7 +19,10 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Dim previous As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(OpenFileDialog1.FileName)
+            ' The image shown before keeps its file open until it is disposed.
+            If previous IsNot Nothing Then previous.Dispose()
             ' File.Copy below throws if IMAGE.BMP already exists.
             If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory + "IMAGE.BMP") Then
                 System.IO.File.Delete(System.AppDomain.CurrentDomain.BaseDirectory + "IMAGE.BMP")
