@@ -90,8 +90,8 @@ Public Class Form1
 
             System.IO.File.Copy(System.AppDomain.CurrentDomain.BaseDirectory + fname, SaveFileDialog1.FileName)
 
-            ' Removing the generated file keeps the next save from finding a stale copy in the
-            ' wait loop and continuing before the tool has finished.
+            ' Removing the generated file keeps the next save from taking a stale copy for the
+            ' tool's output when the tool makes none.
             System.IO.File.Delete(System.AppDomain.CurrentDomain.BaseDirectory + fname)
             MessageBox.Show("File save was successful!", "Success!")
         End If
